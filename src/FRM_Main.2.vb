@@ -382,6 +382,8 @@ Partial Public Class FRM_Main
         If Strings.Left(Return_String, 1) = "O" Then MOD_Communication.Return_OPMInfo(Return_String)
 
         If Strings.Left(Return_String, 1) = "G" Then MOD_Communication.Return_UsableGains(Return_String)
+        If Strings.Left(Return_String, 2) = "DE" Then MOD_Communication.Return_Detektor_Error(Return_String)
+        If Strings.Left(Return_String, 1) = "L" Then MOD_Communication.Return_LambdaCorrection(Return_String)
         ' Any reply except one starting with "DE" clears a pending detector error.
         If MOD_Communication.DET_ERR = True And Strings.Left(Return_String, 2) <> "DE" Then MOD_Communication.Return_Detektor_Error("DETOK")
 

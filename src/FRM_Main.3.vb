@@ -474,7 +474,7 @@ Err1:
         Autogain = False
         AutogainToolStripMenuItem.Checked = False
     End Sub
-    Private Sub Level6ToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub Level6ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles Level6ToolStripMenuItem.Click
         Send_Device("V6")
         Autogain = False
         AutogainToolStripMenuItem.Checked = False
@@ -529,16 +529,16 @@ Err1:
         Modus_scroll = False
     End Sub
 
-    Private Sub AutonullToolStripMenuItem_Click_1(sender As Object, e As EventArgs)
+    Private Sub AutonullToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles AutonullToolStripMenuItem.Click
         Send_Device("$A")
     End Sub
-    Private Sub AutonullResetToolStripMenuItem_Click_1(sender As Object, e As EventArgs)
+    Private Sub AutonullResetToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles AutonullResetToolStripMenuItem.Click
         Send_Device("$R")
     End Sub
-    Private Sub InvertingToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub InvertingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles InvertingToolStripMenuItem.Click
         Send_Device("$C")
     End Sub
-    Private Sub NoninvertingToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub NoninvertingToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NoninvertingToolStripMenuItem.Click
         Send_Device("$N")
     End Sub
     Private Sub TZAInfoToolStripMenuItem_Click(sender As Object, e As EventArgs)
@@ -581,11 +581,10 @@ Err1:
     End Sub
 
     ''' <summary>
-    ''' End stops the process at once, without raising FormClosing or closing any open connection in
-    ''' an orderly way.
+    ''' Closing raises FormClosing, which stops the threads; the device is then closed in order.
     ''' </summary>
     Private Sub BeendenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BeendenToolStripMenuItem.Click
-        End
+        Me.Close()
     End Sub
 
     Private Sub DruckenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DruckenToolStripMenuItem.Click

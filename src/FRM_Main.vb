@@ -101,6 +101,11 @@ Partial Public Class FRM_Main
     ''' </summary>
     Public Autogain_down_threshold As Integer = 8  'Bestimmt ab welchem len_div_x gain herabgestelt werden kann
 
+    'Callbacks, über die die Threads aus MOD_Communication das Fenster aktualisieren
+    Public Delegate Sub setcallback_Conn(LED As Integer, status As Integer)
+    Public Delegate Sub setcallback_Buff_error(err As Integer)
+    Public Delegate Sub setcallback_measure(Return_String As String)
+
     ''' <summary>
     ''' All field initializers of this class run before this body, so none of them can use the
     ''' designer controls; those fields stay Nothing until InitializeComponent returns.

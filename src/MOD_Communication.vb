@@ -176,7 +176,7 @@ Module MOD_Communication
         On Error Resume Next
         ' If FRM_Main is not open, the lookup gives Nothing and On Error Resume Next skips the
         ' Invoke, so the status update is dropped rather than raised.
-        Dim frm As FRM_Main = CType(My.Application.OpenForms.Item("Frm_Main"), FRM_Main)
+        Dim frm As FRM_Main = CType(My.Application.OpenForms.Item("FRM_Main"), FRM_Main)
         frm.Invoke(New FRM_Main.setcallback_Conn(AddressOf frm.updateframe), LED, Status)
     End Sub
     Public Sub CloseDevice()
@@ -261,7 +261,7 @@ Module MOD_Communication
         Dim buff_return As Integer
 
         ' frm_main has to be called
-        Dim frm As FRM_Main = CType(My.Application.OpenForms.Item("Frm_Main"), FRM_Main)
+        Dim frm As FRM_Main = CType(My.Application.OpenForms.Item("FRM_Main"), FRM_Main)
 
         ' loop
         Do
