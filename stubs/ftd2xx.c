@@ -89,7 +89,7 @@ static void command(const char *text)
     else if (!strcmp(text, "$A")) reply("AOK");
     else if (!strcmp(text, "$R")) reply("ROK");
     else if (!strcmp(text, "$I")) {
-        reply("TZA500 Transimpedance Amplifier");
+        reply("TZA500-Rev.B");
         reply("Serial:10042");
         reply("DateofManufacturing:2014-06-30");
     }
