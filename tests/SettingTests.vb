@@ -38,7 +38,9 @@ Public Class SettingTests
             ' 1 nA leaves the bar below the lower threshold of 8: up, as far as x100.000.
             run.SetReadings("I1.0nA")
             ProgramRun.WaitFor(Function() run.Form.gain = 6 And run.Form.Level6ToolStripMenuItem.Checked, "gain 6")
-            Assert.Equal({"V5", "V4", "V5", "V6"}, run.Commands().Where(Function(c) c.StartsWith("V") And c <> "V?"))
+            ' A reading that comes before the reply to a step asks for the same step again.
+            Dim steps = run.Commands().Where(Function(c) c.StartsWith("V") And c <> "V?").ToArray()
+            Assert.Equal({"V5", "V4", "V5", "V6"}, steps.Where(Function(c, i) i = 0 OrElse c <> steps(i - 1)))
         End Using
     End Sub
 
