@@ -65,22 +65,22 @@ Partial Public Class FRM_Main
     Dim Filter_counter As Integer = 1           'Zählervariable für die Filter
     Dim interval_loop_block As Boolean = False  'Steuert die Übergabe zur USB_Bufferroutine aus dem Timer_Inter_LOOP
     '##################### CONSTs für OEM ##########################
-    Public min_sampling_rate As Integer = 50   'minimale zulässige Samplingrate (default) #Konstante
+    Public Const min_sampling_rate As Integer = 50   'minimale zulässige Samplingrate (default) #Konstante
     ''' <summary>
     ''' Same value as default_graph_width, so the default width sits exactly at the lower limit.
     ''' </summary>
     Public min_graph_width As Integer = 10      'minimale zulässige Graphbreite (default) #Konstante
-    Public max_inputbuffer As Integer = 1000    'Maximale Größe des Inputbuffers #Konstante
+    Public Const max_inputbuffer As Integer = 1000    'Maximale Größe des Inputbuffers #Konstante
     ''' <summary>
     ''' Same value as max_inputbuffer (1000), so the alert limit equals the full buffer size;
     ''' raising max_inputbuffer alone does not move it.
     ''' </summary>
-    Public threshold_inputbuffer_alert As Integer = 1000   'Grenzwert Inputbuffer Warnung aktiv #Konstante
+    Public Const threshold_inputbuffer_alert As Integer = 1000   'Grenzwert Inputbuffer Warnung aktiv #Konstante
     ''' <summary>
     ''' Lies below threshold_inputbuffer_alert (500 against 1000), so a fill level between 500 and
     ''' 1000 crosses neither limit; keep this value the lower of the two.
     ''' </summary>
-    Public threshold_inputbuffer_disarm As Integer = 500   'Grenzwert Inputbuffer Warnung Aufhebung #Konstante
+    Public Const threshold_inputbuffer_disarm As Integer = 500   'Grenzwert Inputbuffer Warnung Aufhebung #Konstante
     ''' <summary>
     ''' Lies inside the default source range of min_wavelength 0 to max_wavelength 1600.
     ''' </summary>
