@@ -11,8 +11,9 @@ Public Class FRM_MScale
 
             Dim m As Double
             Dim n As Double
-            m = Convert.ToDouble(Txt_MScale_Max.Text)
-            n = Convert.ToDouble(Txt_MScale_Min.Text)
+            ' Val reads the dot typed here as the decimal point on any system, and a lone dot as 0.
+            m = Val(Txt_MScale_Max.Text)
+            n = Val(Txt_MScale_Min.Text)
             ' Equal limits would give a zero-height range, so nothing is applied.
             If (m <> n) Then
 
@@ -42,7 +43,7 @@ Public Class FRM_MScale
 
     Private Sub Txt_MScale_Min_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_MScale_Min.KeyPress
         'Allow only Numbers and "Backspace"
-        If e.KeyChar <> ChrW(Keys.Back) AndAlso e.KeyChar <> "." AndAlso Not IsNumeric(e.KeyChar) Or Len(Txt_MScale_Min.Text) > 5 Then
+        If e.KeyChar <> ChrW(Keys.Back) AndAlso (e.KeyChar <> "." AndAlso Not IsNumeric(e.KeyChar) Or Len(Txt_MScale_Min.Text) > 5) Then
             e.Handled = True
         End If
     End Sub
@@ -64,7 +65,7 @@ Public Class FRM_MScale
         If e.KeyChar = ChrW(Keys.Return) Then Call Button1_Click(Me, Nothing)
 
         'Allow only Numbers and "Backspace"
-        If e.KeyChar <> ChrW(Keys.Back) AndAlso e.KeyChar <> "." AndAlso Not IsNumeric(e.KeyChar) Or Len(Txt_MScale_Max.Text) > 5 Then
+        If e.KeyChar <> ChrW(Keys.Back) AndAlso (e.KeyChar <> "." AndAlso Not IsNumeric(e.KeyChar) Or Len(Txt_MScale_Max.Text) > 5) Then
             e.Handled = True
         End If
     End Sub

@@ -192,9 +192,9 @@ hell:
 
 
     Private Sub txt_set_average_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_set_average.LostFocus
-        ' Empty text, or any value of 1 or less, becomes 2, so averaging always uses at least two
-        ' samples.
-        If txt_set_average.Text = "" Then
+        ' Text that is no number, such as empty or a lone ".", or any value of 1 or less, becomes
+        ' 2, so averaging always uses at least two samples.
+        If Not IsNumeric(txt_set_average.Text) Then
             txt_set_average.Text = "2"
         ElseIf CInt(txt_set_average.Text) <= 1 Then
             txt_set_average.Text = "2"

@@ -60,6 +60,23 @@ Public Class DialogTests
             Assert.Equal(3000000, axis.Max)
             Assert.Equal(1000000, axis.Min)
             Assert.True(ProgramRun.Get(Function() again.IsDisposed And run.Form.Enabled))
+            ' A lone dot counts as 0, and the dot is the decimal point on a German system too.
+            ProgramRun.Do(Sub()
+                              Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                              Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                              Try
+                                  ContextMenu(run)("Manuscale").PerformClick()
+                                  Dim dialog = TZA500.My.MyProject.Forms.FRM_MScale
+                                  dialog.Combo_MScale.SelectedIndex = 1
+                                  dialog.Txt_MScale_Min.Text = "."
+                                  dialog.Txt_MScale_Max.Text = "1.5"
+                                  dialog.Btn_OK.PerformClick()
+                              Finally
+                                  Threading.Thread.CurrentThread.CurrentCulture = culture
+                              End Try
+                          End Sub)
+            Assert.Equal(1500, axis.Max)
+            Assert.Equal(0, axis.Min)
         End Using
     End Sub
 
@@ -71,6 +88,10 @@ Public Class DialogTests
                               Assert.False(run.Form.Enabled)
                               Dim dialog = TZA500.My.MyProject.Forms.FRM_Preferences
                               Assert.Equal("100", dialog.Txt_repeat_xwidth.Text)
+                              ' A count that is no number, such as a lone dot, becomes 2 on leaving the box.
+                              dialog.txt_set_average.Text = "."
+                              ProgramRun.Raise(dialog.txt_set_average, "OnLostFocus", EventArgs.Empty)
+                              Assert.Equal("2", dialog.txt_set_average.Text)
                               dialog.Txt_repeat_xwidth.Text = "20"
                               dialog.txt_set_timedelay.Text = "80"
                               dialog.txt_set_average.Text = "5"
