@@ -463,7 +463,7 @@ Partial Public Class FRM_Main
         Dim point_list As IPointList = li.Points
         MOD_Communication.Send_Device("$I")
         ' Only the first save asks for a path. Later saves overwrite File_Path without a dialog,
-        ' so FilterIndex stays at its default of 1 and the TZA layout is written.
+        ' in the CSV layout when its extension is .CSV and in the TZA layout otherwise.
         If File_Path = "" Then
 
             save_file.Filter = "TZA files (*.TZA)|*.TZA|All files (*.*)|*.*|CSV files (*.CSV)|*.CSV"
@@ -479,6 +479,7 @@ Partial Public Class FRM_Main
 
         Else
             save_file.FileName = File_Path
+            If UCase(Path.GetExtension(File_Path)) = ".CSV" Then save_file.FilterIndex = 3
         End If
 
         Dim myStreamWriter As New StreamWriter(save_file.FileName, False)

@@ -22,6 +22,9 @@ Public Class FileTests
             lines = File.ReadAllLines(csv)
             Assert.Equal("Unit: nA", lines(1))
             Assert.Equal(values.Select(Function(v, i) i & ";" & v), lines.Skip(2))
+            ' Save writes the same file again without asking, still in the CSV layout.
+            ProgramRun.Do(Sub() run.Form.SpeichernToolStripMenuItem.PerformClick())
+            Assert.Equal(values.Select(Function(v, i) i & ";" & v), File.ReadAllLines(csv).Skip(2))
         End Using
     End Sub
 
