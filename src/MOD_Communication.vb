@@ -76,6 +76,8 @@ Module MOD_Communication
                 Do
                     ERR_Status = True
                     Dim Device_Name As String = "TZA500"
+                    ' A handle still open after a failed write is closed before the new open.
+                    If FT_Handle <> IntPtr.Zero Then FT_Close(FT_Handle)
 
                     ' Flag 2 makes FT_OpenEx match the device by its description string. The inner
                     ' loop retries until the open and setup succeed or termination is set.
@@ -193,6 +195,10 @@ Module MOD_Communication
             ' statusLED is 1 on both outcomes; only Status distinguishes them.
             statusLED = 1
         End If
+        ' The handle is gone: a setup step that failed stops the steps after it, and the next
+        ' open starts from no handle.
+        FT_Status = FT_IO_ERROR
+        FT_Handle = IntPtr.Zero
 
 
         ' A detector error overrides the close status with code 7. ERR_Status is set so OpenDevice
@@ -638,7 +644,7 @@ Module MOD_Communication
 
 
             Select Case scaling
-                Case 0 To 3
+                Case Is <= 3
                     Faktor = digits
                     Stromstring = "nA"
                 Case 4 To 6
@@ -846,8 +852,8 @@ Module MOD_Communication
                 ' do this to handle the out of range index error
             End Try
         Next
-        ' Reached only when all six digits are present. LastAllowedGain then keeps its previous
-        ' value.
+        ' Reached only when all six digits are present, so all six levels are allowed again.
+        FRM_Main.LastAllowedGain = 6
         FRM_Main.AutonullToolStripMenuItem.Checked = True
         FRM_Main.AutonullResetToolStripMenuItem.Checked = False
     End Sub
