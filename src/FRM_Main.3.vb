@@ -13,6 +13,7 @@ Partial Public Class FRM_Main
         Dim filter_name As String = ""
         Dim loop_int As Integer
         Dim dummy_string As String = ""
+        Dim objReader As System.IO.StreamReader
 
         openFileDialog_.Filter = "FLT files (*.FLT)|*.FLT|All files (*.*)|*.*"
         openFileDialog_.FilterIndex = 1
@@ -35,7 +36,7 @@ Partial Public Class FRM_Main
                 GoTo Err1
             End If
 
-            Dim objReader As New System.IO.StreamReader(openFileDialog_.FileName, False)
+            objReader = New System.IO.StreamReader(openFileDialog_.FileName, False)
 
             loop_int = 0
 
@@ -117,6 +118,11 @@ Partial Public Class FRM_Main
         check_minmax_wavelenth()
         Exit Sub
 Err_:
+        ' A file that fails to load is closed, and its slot stays free.
+        If Not objReader Is Nothing Then
+            objReader.Close()
+            Filter_array(Filter_counter, 0) = 0
+        End If
         ERROR_Messages(language, 2)
         Exit Sub
 Err1:
@@ -851,6 +857,7 @@ Err1:
                 Filter_array(0, 0) = 1
                 NoFilterToolStripMenuItem.Checked = True
             End If
+            Filter1ToolStripMenuItem.Checked = False
         End If
     End Sub
 End Class

@@ -22,6 +22,7 @@ Partial Public Class FRM_Main
                 Filter_array(0, 0) = 1
                 NoFilterToolStripMenuItem.Checked = True
             End If
+            Filter2ToolStripMenuItem.Checked = False
         End If
     End Sub
 
@@ -35,6 +36,7 @@ Partial Public Class FRM_Main
                 Filter_array(0, 0) = 1
                 NoFilterToolStripMenuItem.Checked = True
             End If
+            Filter3ToolStripMenuItem.Checked = False
         End If
     End Sub
 
@@ -48,6 +50,7 @@ Partial Public Class FRM_Main
                 Filter_array(0, 0) = 1
                 NoFilterToolStripMenuItem.Checked = True
             End If
+            Filter4ToolStripMenuItem.Checked = False
         End If
     End Sub
 
@@ -61,6 +64,7 @@ Partial Public Class FRM_Main
                 Filter_array(0, 0) = 1
                 NoFilterToolStripMenuItem.Checked = True
             End If
+            Filter5ToolStripMenuItem.Checked = False
         End If
     End Sub
 
@@ -85,7 +89,7 @@ Partial Public Class FRM_Main
     Public Sub ToolStripTextBox1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripTextBox1.Leave
         ' Abfrage ob innerhalb des zulässigen Messbereich.
 
-        If CInt(ToolStripTextBox1.Text) < min_wavelength Then
+        If ToolStripTextBox1.Text = "" OrElse CInt(ToolStripTextBox1.Text) < min_wavelength Then
             ' Assigning Text fires TextChanged, which checks the range again on the new value.
             ToolStripTextBox1.Text = min_wavelength
             ERROR_Messages(language, 7)
