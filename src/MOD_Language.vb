@@ -3,8 +3,8 @@ Module MOD_Language
     ''' One Font instance is handed to every control below in all branches, and this module never
     ''' disposes it.
     ''' </summary>
-    Private EU_Font_grp As New Drawing.Font("Thoma", 8, System.Drawing.FontStyle.Regular)
-    Private EU_Font As String = "Thoma"
+    Private EU_Font_grp As New Drawing.Font("Tahoma", 8, System.Drawing.FontStyle.Regular)
+    Private EU_Font As String = "Tahoma"
     Private CN_Font As String = "KaiTi_GB2312"
     ''' <summary>
     ''' Chinese text uses a 10 pt font against 8 pt for the European languages, so control sizes can
@@ -173,7 +173,7 @@ Module MOD_Language
                 FRM_Dialog.Font = EU_Font_grp
                 FRM_About.LabelVersion.Text = "Version"
                 FRM_About.LabelCopyright.Text = "Copyright"
-                FRM_About.Text = "TZA500"
+                FRM_Dialog.Text = "TZA500"
             End If
         End If
         If language = "EN" Then                                 'Sprache 
@@ -317,7 +317,7 @@ Module MOD_Language
                 FRM_Dialog.Font = EU_Font_grp
                 FRM_About.LabelVersion.Text = "Version"
                 FRM_About.LabelCopyright.Text = "Copyright"
-                FRM_About.Text = "TZA500"
+                FRM_Dialog.Text = "TZA500"
             End If
 
         End If
@@ -461,7 +461,7 @@ Module MOD_Language
                 FRM_Dialog.Font = CN_Font_grp
                 FRM_About.LabelVersion.Text = "版本"
                 FRM_About.LabelCopyright.Text = " 版权"
-                FRM_About.Text = "TZA500"
+                FRM_Dialog.Text = "TZA500"
             End If
 
         End If

@@ -21,7 +21,7 @@ Module MOD_Timer
                 timer_count = processor_freq * elapsed_time / 1000
                 QueryPerformanceCounter(timer_value)
                 timer_value = timer_value + timer_count
-                If elapsed_time <= 500 Then
+                If elapsed_time < 500 Then
                     ' Sleeps one millisecond short, then spins on the counter to hit the deadline.
                     System.Threading.Thread.Sleep(elapsed_time - 1)
                 Else
@@ -34,7 +34,7 @@ Module MOD_Timer
                 End If
                 ' A long wait cut short by an interval change or termination leaves elapsed_time
                 ' at 500 or more, so no reading is sent.
-                If elapsed_time <= 500 Then
+                If elapsed_time < 500 Then
                     Do
                         QueryPerformanceCounter(timer_count)
                     Loop Until timer_count > timer_value
