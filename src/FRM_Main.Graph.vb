@@ -6,8 +6,6 @@ Imports System.Threading
 Partial Public Class FRM_Main
     Inherits System.Windows.Forms.Form
 
-    'FRM Main Parameter
-
     'Form Main Load Case
     Private Sub FRM_Main_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim loop_i As Integer

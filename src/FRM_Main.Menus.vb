@@ -1,8 +1,6 @@
 Option Explicit On
 Imports System.IO
 #Disable Warning BC42105 ' Funktionsergebnis geht nie von diesem Wert aus
-#Disable Warning BC42105 ' Funktionsergebnis geht nie von diesem Wert aus
-#Disable Warning BC42105 ' Funktionsergebnis geht nie von diesem Wert aus
 
 Partial Public Class FRM_Main
     Inherits System.Windows.Forms.Form

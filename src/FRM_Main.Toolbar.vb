@@ -6,8 +6,6 @@ Imports Microsoft.Win32
 Partial Public Class FRM_Main
     Inherits System.Windows.Forms.Form
 
-    'Wird vom Windows Form-Designer benötigt.
-
 #Region "Main Menu"
 
     Private Sub Filter2ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Filter2ToolStripMenuItem1.Click
