@@ -47,7 +47,7 @@ Partial Class FRM_Main
         Me.ExportierenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.toolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator()
         Me.DruckenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.DruckvorschauToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SeiteEinrichtenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.SeitenansichtToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.toolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator()
         Me.BeendenToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -379,7 +379,7 @@ Partial Class FRM_Main
         '
         'DateiToolStripMenuItem
         '
-        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ÖffnenToolStripMenuItem, Me.toolStripSeparator2, Me.SpeichernToolStripMenuItem, Me.SpeichernunterToolStripMenuItem, Me.ExportierenToolStripMenuItem, Me.toolStripSeparator3, Me.DruckenToolStripMenuItem, Me.DruckvorschauToolStripMenuItem, Me.SeitenansichtToolStripMenuItem, Me.toolStripSeparator4, Me.BeendenToolStripMenuItem})
+        Me.DateiToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ÖffnenToolStripMenuItem, Me.toolStripSeparator2, Me.SpeichernToolStripMenuItem, Me.SpeichernunterToolStripMenuItem, Me.ExportierenToolStripMenuItem, Me.toolStripSeparator3, Me.DruckenToolStripMenuItem, Me.SeiteEinrichtenToolStripMenuItem, Me.SeitenansichtToolStripMenuItem, Me.toolStripSeparator4, Me.BeendenToolStripMenuItem})
         Me.DateiToolStripMenuItem.Name = "DateiToolStripMenuItem"
         Me.DateiToolStripMenuItem.Size = New System.Drawing.Size(37, 20)
         Me.DateiToolStripMenuItem.Text = "&File"
@@ -433,11 +433,11 @@ Partial Class FRM_Main
         Me.DruckenToolStripMenuItem.Size = New System.Drawing.Size(148, 22)
         Me.DruckenToolStripMenuItem.Text = "&Print"
         '
-        'DruckvorschauToolStripMenuItem
+        'SeiteEinrichtenToolStripMenuItem
         '
-        Me.DruckvorschauToolStripMenuItem.Name = "DruckvorschauToolStripMenuItem"
-        Me.DruckvorschauToolStripMenuItem.Size = New System.Drawing.Size(148, 22)
-        Me.DruckvorschauToolStripMenuItem.Text = "Page setup"
+        Me.SeiteEinrichtenToolStripMenuItem.Name = "SeiteEinrichtenToolStripMenuItem"
+        Me.SeiteEinrichtenToolStripMenuItem.Size = New System.Drawing.Size(148, 22)
+        Me.SeiteEinrichtenToolStripMenuItem.Text = "Page setup"
         '
         'SeitenansichtToolStripMenuItem
         '

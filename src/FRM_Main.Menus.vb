@@ -10,7 +10,7 @@ Partial Public Class FRM_Main
         Dim openFileDialog_ As New OpenFileDialog
         Dim filter_name As String = ""
         Dim loop_int As Integer
-        Dim dummy_string As String = ""
+        Dim file_line As String = ""
         Dim objReader As System.IO.StreamReader
 
         openFileDialog_.Filter = "FLT files (*.FLT)|*.FLT|All files (*.*)|*.*"
@@ -40,15 +40,15 @@ Partial Public Class FRM_Main
 
             Do
 
-                dummy_string = objReader.ReadLine
+                file_line = objReader.ReadLine
                 If loop_int = 0 Then
-                    filter_name = dummy_string
+                    filter_name = file_line
                     Filter_array(Filter_counter, loop_int) = 1.0
                 Else
                     ' Later lines go into columns 1, 2, ... in file order. Columns 1 and 2 are the
                     ' lower and upper limits that check_minmax_wavelenth reads. A line that does
                     ' not parse raises an error and jumps to Err_.
-                    Filter_array(Filter_counter, loop_int) = double_parser(dummy_string)
+                    Filter_array(Filter_counter, loop_int) = double_parser(file_line)
                 End If
                 loop_int += 1
             Loop Until objReader.EndOfStream = True
@@ -189,7 +189,7 @@ Err1:
             SpeichernToolStripMenuItem.Enabled = False
             SpeichernunterToolStripMenuItem.Enabled = False
             DruckenToolStripMenuItem.Enabled = True
-            DruckvorschauToolStripMenuItem.Enabled = True
+            SeiteEinrichtenToolStripMenuItem.Enabled = True
             SeitenansichtToolStripMenuItem.Enabled = True
             ExportierenToolStripMenuItem.Enabled = False
             EinzelsequenzToolStripMenuItem.Enabled = False
@@ -244,7 +244,7 @@ Err1:
             SpeichernToolStripMenuItem.Enabled = True
             SpeichernunterToolStripMenuItem.Enabled = True
             DruckenToolStripMenuItem.Enabled = True
-            DruckvorschauToolStripMenuItem.Enabled = True
+            SeiteEinrichtenToolStripMenuItem.Enabled = True
             SeitenansichtToolStripMenuItem.Enabled = True
             ExportierenToolStripMenuItem.Enabled = True
             EinzelsequenzToolStripMenuItem.Enabled = True
@@ -336,7 +336,7 @@ Err1:
             SpeichernToolStripMenuItem.Enabled = False
             SpeichernunterToolStripMenuItem.Enabled = False
             DruckenToolStripMenuItem.Enabled = False
-            DruckvorschauToolStripMenuItem.Enabled = False
+            SeiteEinrichtenToolStripMenuItem.Enabled = False
             SeitenansichtToolStripMenuItem.Enabled = False
             ExportierenToolStripMenuItem.Enabled = False
             EinzelsequenzToolStripMenuItem.Enabled = False
@@ -599,11 +599,7 @@ Err1:
         zg1.DoPrintPreview()
     End Sub
 
-    ''' <summary>
-    ''' Despite the name, this opens ZedGraph's page setup. The print preview is on
-    ''' SeitenansichtToolStripMenuItem.
-    ''' </summary>
-    Private Sub DruckvorschauToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DruckvorschauToolStripMenuItem.Click
+    Private Sub SeiteEinrichtenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SeiteEinrichtenToolStripMenuItem.Click
         zg1.DoPageSetup()
     End Sub
 

@@ -33,7 +33,7 @@ Public Class FRM_Preferences
     End Sub
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Set_Cancel.Click
+    Private Sub BTN_Set_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_Set_Cancel.Click
 
         Me.Close()
 
@@ -41,7 +41,7 @@ Public Class FRM_Preferences
 
     Private Sub BTN_set_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTN_set_OK.Click
 
-        Dim refresh_string As Boolean = False
+        Dim lang_change As Boolean = False
 
         ' A field is applied only when it is not empty and its number is above zero. Otherwise
         ' FRM_Main keeps its previous value.
@@ -71,28 +71,28 @@ Public Class FRM_Preferences
             If FRM_Main.language <> "DE" Then
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\TZA500", "language", "DE")
                 FRM_Main.language = "DE"
-                refresh_string = True
+                lang_change = True
             End If
         End If
         If Combo_Language.SelectedIndex = 1 Then
             If FRM_Main.language <> "EN" Then
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\TZA500", "language", "EN")
                 FRM_Main.language = "EN"
-                refresh_string = True
+                lang_change = True
             End If
         End If
         If Combo_Language.SelectedIndex = 2 Then
             If FRM_Main.language <> "CN" Then
                 My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Dortetor Engineering\TZA500", "language", "CN")
                 FRM_Main.language = "CN"
-                refresh_string = True
+                lang_change = True
             End If
         End If
 
         '********** Set Language **************
 
 
-        FRM_Main.settings_init(refresh_string)
+        FRM_Main.settings_init(lang_change)
 
         ' These are stored under the current user's hive, so each Windows user keeps their own
         ' settings.

@@ -28,12 +28,12 @@ Module MOD_Language
                 ' panel keeps its old font. MenuStrip and StatusStrip both derive from ToolStrip,
                 ' so the second test matches them too. For a MenuStrip that sets the same font a
                 ' second time.
-                For Each Dropper As Control In FRM_Main.Controls
-                    If TypeOf Dropper Is MenuStrip Then         'Wenn Objekt vom typ Menue ist 
-                        DirectCast(Dropper, MenuStrip).Font = EU_Font_grp
+                For Each main_control As Control In FRM_Main.Controls
+                    If TypeOf main_control Is MenuStrip Then         'Wenn Objekt vom typ Menue ist 
+                        DirectCast(main_control, MenuStrip).Font = EU_Font_grp
                     End If
-                    If TypeOf Dropper Is ToolStrip Then         'Wenn Objekt vom typ ToolStrip
-                        DirectCast(Dropper, ToolStrip).Font = EU_Font_grp
+                    If TypeOf main_control Is ToolStrip Then         'Wenn Objekt vom typ ToolStrip
+                        DirectCast(main_control, ToolStrip).Font = EU_Font_grp
                     End If
                 Next
 
@@ -55,7 +55,7 @@ Module MOD_Language
                 FRM_Main.SpeichernunterToolStripMenuItem.Text = "Speichern &unter"
                 FRM_Main.ExportierenToolStripMenuItem.Text = "&Exportieren"
                 FRM_Main.DruckenToolStripMenuItem.Text = "&Drucken"
-                FRM_Main.DruckvorschauToolStripMenuItem.Text = "Seite ein&richten"
+                FRM_Main.SeiteEinrichtenToolStripMenuItem.Text = "Seite ein&richten"
                 FRM_Main.SeitenansichtToolStripMenuItem.Text = "&Seitenansicht"
                 FRM_Main.BeendenToolStripMenuItem.Text = "&Beenden"
                 FRM_Main.BearbeitenToolStripMenuItem.Text = "&Bearbeiten"
@@ -180,12 +180,12 @@ Module MOD_Language
 
             If Frame = "ALL" Or Frame = "MAIN" Then             'Hauptfenster
 
-                For Each Dropper As Control In FRM_Main.Controls
-                    If TypeOf Dropper Is MenuStrip Then
-                        DirectCast(Dropper, MenuStrip).Font = EU_Font_grp
+                For Each main_control As Control In FRM_Main.Controls
+                    If TypeOf main_control Is MenuStrip Then
+                        DirectCast(main_control, MenuStrip).Font = EU_Font_grp
                     End If
-                    If TypeOf Dropper Is ToolStrip Then
-                        DirectCast(Dropper, ToolStrip).Font = EU_Font_grp
+                    If TypeOf main_control Is ToolStrip Then
+                        DirectCast(main_control, ToolStrip).Font = EU_Font_grp
                     End If
                 Next
 
@@ -202,7 +202,7 @@ Module MOD_Language
                 FRM_Main.SpeichernunterToolStripMenuItem.Text = "Save &as"
                 FRM_Main.ExportierenToolStripMenuItem.Text = "&Export"
                 FRM_Main.DruckenToolStripMenuItem.Text = "&Print"
-                FRM_Main.DruckvorschauToolStripMenuItem.Text = "Pa&ge setup"
+                FRM_Main.SeiteEinrichtenToolStripMenuItem.Text = "Pa&ge setup"
                 FRM_Main.SeitenansichtToolStripMenuItem.Text = "Pre&view"
                 FRM_Main.BeendenToolStripMenuItem.Text = "Ex&it"
                 FRM_Main.BearbeitenToolStripMenuItem.Text = "&Edit"
@@ -328,12 +328,12 @@ Module MOD_Language
 
                 ' Same scan as in the other languages, but with the Chinese font, so switching
                 ' language always replaces the strip fonts.
-                For Each Dropper As Control In FRM_Main.Controls
-                    If TypeOf Dropper Is MenuStrip Then
-                        DirectCast(Dropper, MenuStrip).Font = CN_Font_grp
+                For Each main_control As Control In FRM_Main.Controls
+                    If TypeOf main_control Is MenuStrip Then
+                        DirectCast(main_control, MenuStrip).Font = CN_Font_grp
                     End If
-                    If TypeOf Dropper Is ToolStrip Then
-                        DirectCast(Dropper, ToolStrip).Font = CN_Font_grp
+                    If TypeOf main_control Is ToolStrip Then
+                        DirectCast(main_control, ToolStrip).Font = CN_Font_grp
                     End If
                 Next
                 FRM_Main.zg1.GraphPane.Title.FontSpec.Family = CN_Font
@@ -347,7 +347,7 @@ Module MOD_Language
                 FRM_Main.SpeichernunterToolStripMenuItem.Text = "另存为"
                 FRM_Main.ExportierenToolStripMenuItem.Text = "导出"
                 FRM_Main.DruckenToolStripMenuItem.Text = "打印"
-                FRM_Main.DruckvorschauToolStripMenuItem.Text = "页面设置"
+                FRM_Main.SeiteEinrichtenToolStripMenuItem.Text = "页面设置"
                 FRM_Main.SeitenansichtToolStripMenuItem.Text = "预览"
                 FRM_Main.BeendenToolStripMenuItem.Text = "退出"
                 FRM_Main.BearbeitenToolStripMenuItem.Text = "编辑"

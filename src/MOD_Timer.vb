@@ -8,13 +8,13 @@ Module MOD_Timer
 
     Public Sub acquisition_timer()
         Dim processor_freq As Long, elapsed_time As Long
-        Dim timer_count As Long, timer_value As Long, temp_Int As Long
+        Dim timer_count As Long, timer_value As Long, start_interval As Long
         elapsed_time = 0
         QueryPerformanceFrequency(processor_freq)
         Do
             If timer_active Then
                 elapsed_time = Interval
-                temp_Int = Interval
+                start_interval = Interval
                 ' Intervals below the minimum become 30 ms.
                 If elapsed_time < FRM_Main.min_sampling_rate Then elapsed_time = 30
                 ' Milliseconds to counter ticks; at 10,000,000 Hz, 30 ms gives 300,000 ticks.
@@ -29,7 +29,7 @@ Module MOD_Timer
                         System.Threading.Thread.Sleep(500)
                         elapsed_time = elapsed_time - 500
 
-                    Loop Until elapsed_time < 500 Or Interval <> temp_Int Or termination
+                    Loop Until elapsed_time < 500 Or Interval <> start_interval Or termination
                     If elapsed_time < 500 And elapsed_time > 1 Then Sleep(elapsed_time - 1)
                 End If
                 ' A long wait cut short by an interval change or termination leaves elapsed_time
