@@ -3,13 +3,8 @@ Public NotInheritable Class FRM_About
         ' Runs for every way the window is closed.
         FRM_Main.Enabled = True 'enable the main window
     End Sub
-    Private Sub AboutBox1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FRM_About_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Lokalisieren der Bauteile
-        If My.Application.Info.Title <> "" Then
-            Dim applicationTitle As String = My.Application.Info.Title
-        Else
-            IO.Path.GetFileNameWithoutExtension(My.Application.Info.AssemblyName)
-        End If
         LabelProductName.Text = My.Application.Info.ProductName
         ' The version is a fixed string, not read from the assembly information.
         LabelVersion.Text = String.Format("Version {0}", "1.10")

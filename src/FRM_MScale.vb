@@ -3,10 +3,10 @@ Imports ZedGraph
 
 Public Class FRM_MScale
     ''' <summary>Set the new Y-Axis scale.</summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
+    Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
 
         ' Both boxes must hold text; otherwise the dialog closes with the scale unchanged.
-        If CStr(Txt_MScale_Max.Text) > "" And CStr(Txt_MScale_Min.Text) > "" Then
+        If Txt_MScale_Max.Text > "" And Txt_MScale_Min.Text > "" Then
             Dim temp As Double
 
             Dim m As Double
@@ -62,7 +62,7 @@ Public Class FRM_MScale
 
     Private Sub Txt_MScale_Max_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_MScale_Max.KeyPress
         ' Enter applies the limits and closes the dialog.
-        If e.KeyChar = ChrW(Keys.Return) Then Call Button1_Click(Me, Nothing)
+        If e.KeyChar = ChrW(Keys.Return) Then Call Btn_OK_Click(Me, Nothing)
 
         'Allow only Numbers and "Backspace"
         If e.KeyChar <> ChrW(Keys.Back) AndAlso (e.KeyChar <> "." AndAlso Not IsNumeric(e.KeyChar) Or Len(Txt_MScale_Max.Text) > 5) Then

@@ -76,10 +76,10 @@ Partial Public Class FRM_Main
         Com_thread.Start()
         Dim Read_thread As Thread = New Thread(AddressOf MOD_Communication.Read_Device)
         Read_thread.Start()
-        Dim cBRead_thread As Thread = New Thread(AddressOf MOD_Timer.acquisition_timer)
+        Dim Timer_thread As Thread = New Thread(AddressOf MOD_Timer.acquisition_timer)
         ' The acquisition thread runs at a higher priority than the UI and read threads.
-        cBRead_thread.Priority = ThreadPriority.Highest
-        cBRead_thread.Start()
+        Timer_thread.Priority = ThreadPriority.Highest
+        Timer_thread.Start()
     End Sub
 
     Private Sub FRM_Main_Resize(sender As Object, e As EventArgs) Handles Me.Resize
@@ -456,8 +456,7 @@ Partial Public Class FRM_Main
         Dim loop_i As Integer
         Dim save_file As New SaveFileDialog()
         Dim li As LineItem = TryCast(zg1.GraphPane.CurveList(0), LineItem)
-        If li Is Nothing Then : Return
-        End If
+        If li Is Nothing Then Return
         Dim point_list As IPointList = li.Points
         MOD_Communication.Send_Device("$I")
         ' Only the first save asks for a path. Later saves overwrite File_Path without a dialog,
@@ -481,8 +480,7 @@ Partial Public Class FRM_Main
         End If
 
         Dim myStreamWriter As New StreamWriter(save_file.FileName, False)
-        If myStreamWriter Is Nothing Or point_list Is Nothing Then : Return
-        End If
+        If myStreamWriter Is Nothing Or point_list Is Nothing Then Return
 
         ' These two header lines are what the loader skips before reading values.
         myStreamWriter.Write("Date and time :" & DateTime.Now.ToLocalTime())
@@ -519,24 +517,21 @@ ERR_handler:
         ' Any error jumps to message 2.
         On Error GoTo ERR_handler
         Dim lineCount As Integer
-        Dim save_file As New OpenFileDialog()
+        Dim open_file As New OpenFileDialog()
         Dim li As LineItem = TryCast(zg1.GraphPane.CurveList(0), LineItem)
-        If li Is Nothing Then : Return
-        End If
+        If li Is Nothing Then Return
         Dim point_list As IPointListEdit = li.Points
-        If point_list Is Nothing Then : Return
-        End If
-        save_file.Filter = "TZA files (*.TZA)|*.TZA|All files (*.*)|*.*"
-        save_file.FilterIndex = 1
-        save_file.RestoreDirectory = True
-        If save_file.ShowDialog() <> DialogResult.OK Then
+        If point_list Is Nothing Then Return
+        open_file.Filter = "TZA files (*.TZA)|*.TZA|All files (*.*)|*.*"
+        open_file.FilterIndex = 1
+        open_file.RestoreDirectory = True
+        If open_file.ShowDialog() <> DialogResult.OK Then
             Return
         End If
 
 
-        Dim myStreamReader As New StreamReader(save_file.FileName, False)
-        If myStreamReader Is Nothing Or point_list Is Nothing Then : Return
-        End If
+        Dim myStreamReader As New StreamReader(open_file.FileName, False)
+        If myStreamReader Is Nothing Or point_list Is Nothing Then Return
 
         Dim LineText As String
         Dim Z As Integer
@@ -556,7 +551,6 @@ ERR_handler:
         For lineCount = 0 To StringCount(LineText, ";", StringComparison.Ordinal)
             Z = InStr(LineText, ";")
             If Z > 1 Then
-                Strings.Left(LineText, Z - 1)
                 point_list.Add(lineCount, double_parser(Strings.Left(LineText, Z - 1)))
                 LineText = Strings.Right(LineText, Len(LineText) - Z)
             End If

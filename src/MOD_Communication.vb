@@ -259,12 +259,11 @@ Module MOD_Communication
         Dim flagEndRead As Boolean
         Dim flagReadError As Boolean
         Dim Usage_ib As Integer
-        ' Declared outside the loop so the previous level survives between passes. buff_return is
+        ' Declared outside the loop so the previous level survives between passes. The state is
         ' sent only when the level changes.
         Dim Usage_ib_old As Integer
         Dim Usage_ib_state As Integer
         Dim Res As Integer
-        Dim buff_return As Integer
 
         ' frm_main has to be called
         Dim frm As FRM_Main = CType(My.Application.OpenForms.Item("FRM_Main"), FRM_Main)
@@ -318,9 +317,8 @@ Module MOD_Communication
                     End If
 
                     Usage_ib_old = Usage_ib
-                    buff_return = Usage_ib_state
 
-                    frm.Invoke(New FRM_Main.setcallback_Buff_error(AddressOf frm.buffer_error), buff_return)
+                    frm.Invoke(New FRM_Main.setcallback_Buff_error(AddressOf frm.buffer_error), Usage_ib_state)
 
                 End If
 
@@ -494,7 +492,7 @@ Module MOD_Communication
         Dim scaling As Integer
         Dim Faktor As Double
         Dim Stromstring As String
-        Dim Setzen As Boolean
+        Dim negative As Boolean
         Dim measure_averaged As Double
 
         Stromstring = "nA"
@@ -507,10 +505,10 @@ Module MOD_Communication
         ' check for minus values
         ' for mW measurements
         If digits < 0 Then
-            Setzen = True
+            negative = True
             digits = digits * (-1)
         Else
-            Setzen = False
+            negative = False
         End If
 
         ' Bargraph einbauen
@@ -599,7 +597,7 @@ Module MOD_Communication
 
         ' check for minus values
         ' for mW measurements
-        If Setzen = True Then
+        If negative = True Then
             digits = digits * (-1)
         End If
 
@@ -776,12 +774,10 @@ Module MOD_Communication
         End If
     End Sub
     Public Sub Return_LambdaCorrection(ByVal Correction As String)
-        Dim Faktor As Double
         'Position of data string is always the same for the lambda table value
         'so no if function needed
         Correction = Mid(Correction, 4, 5)
-        Faktor = FRM_Main.double_parser(Correction)
-        Correction_factor = Faktor
+        Correction_factor = FRM_Main.double_parser(Correction)
         break = False
     End Sub
     Public Sub Return_Detektor_Error(ByVal Err As String)
